@@ -2744,7 +2744,7 @@ Public Class DesignerSettings
             Return _ShowTablePanelHeading
         End Get
         Set(ByVal Value As Boolean)
-            _ShowTablePanelHeading = True
+            _ShowTablePanelHeading = Value
             UpdateSetting(ConfigurationKey.ShowTablePanelHeading, Value.ToString)
         End Set
     End Property
@@ -2777,7 +2777,7 @@ Public Class DesignerSettings
             Return _EditTablePanelHeading
         End Get
         Set(ByVal Value As Boolean)
-            _EditTablePanelHeading = True
+            _EditTablePanelHeading = Value
             UpdateSetting(ConfigurationKey.EditTablePanelHeading, Value.ToString)
         End Set
     End Property
@@ -2811,6 +2811,7 @@ Public Class DesignerSettings
         End Get
         Set(ByVal value As Boolean)
             _pageFooter = value
+            UpdateSetting(ConfigurationKey.PageFooter, value.ToString)
         End Set
     End Property
 
@@ -2821,6 +2822,7 @@ Public Class DesignerSettings
         End Get
         Set(ByVal value As Boolean)
             _pageHeader = value
+            UpdateSetting(ConfigurationKey.PageHeader, value.ToString)
         End Set
     End Property
 
@@ -2853,6 +2855,7 @@ Public Class DesignerSettings
         End Get
         Set(ByVal value As Boolean)
             _MenuControl = value
+            UpdateSetting(ConfigurationKey.MenuControl, value.ToString)
         End Set
     End Property
 
@@ -2863,6 +2866,7 @@ Public Class DesignerSettings
         End Get
         Set(ByVal value As Boolean)
             _EditSelectRecord = value
+            UpdateSetting(ConfigurationKey.EditSelectRecord, value.ToString)
         End Set
     End Property
 
@@ -2873,6 +2877,7 @@ Public Class DesignerSettings
         End Get
         Set(ByVal value As Boolean)
             _ShowSearchPage = value
+            UpdateSetting(ConfigurationKey.ShowSearchPage, value.ToString)
         End Set
     End Property
 
@@ -2883,6 +2888,7 @@ Public Class DesignerSettings
         End Get
         Set(ByVal value As Boolean)
             _EditSearchPage = value
+            UpdateSetting(ConfigurationKey.EditSearchPage, value.ToString)
         End Set
     End Property
 
@@ -3073,6 +3079,7 @@ Public Class DesignerSettings
                 _EnableColumnSortShow = GetBooleanSetting(ConfigurationKey.EnableColumnSortShow, _EnableColumnSortShow)
                 _StdPages = GetSetting(ConfigurationKey.StdPages)
                 _StoredProcedurePrefix = GetSetting(ConfigurationKey.StoredProcedurePrefix)
+                _Theme = GetSetting(ConfigurationKey.Theme)
                 _TraceEnabled = GetBooleanSetting(ConfigurationKey.TraceEnabled, _TraceEnabled)
                 _TraceGenerations = GetSetting(ConfigurationKey.TraceGenerations)
                 _WindowState = GetSetting(ConfigurationKey.WindowState)
@@ -3082,6 +3089,7 @@ Public Class DesignerSettings
                 _WindowLocationY = GetSetting(ConfigurationKey.WindowLocationY)
                 _TraceURL = GetSetting(ConfigurationKey.TraceURL)
                 _TrialVersion = GetSetting(ConfigurationKey.TrialVersion)
+                _DefaultDeploymentFolder = GetSetting(ConfigurationKey.DefaultDeploymentFolder)
                 _ViewAppExplorer = GetBooleanSetting(ConfigurationKey.ViewAppExplorer, _ViewAppExplorer)
                 _ViewBuildDialog = GetBooleanSetting(ConfigurationKey.ViewBuildDialog, _ViewBuildDialog)
                 _ViewLivePreview = GetBooleanSetting(ConfigurationKey.ViewLivePreview, _ViewLivePreview)
@@ -3168,9 +3176,9 @@ Public Class DesignerSettings
                 _SaveRecord = GetBooleanSetting(ConfigurationKey.SaveButton, _SaveRecord)
                 _EditRefreshRecord = GetBooleanSetting(ConfigurationKey.EditRefreshRecord, _EditRefreshRecord)
                 _EditResetFilters = GetBooleanSetting(ConfigurationKey.EditPanelResetFilters, _EditResetFilters)
-                _EditRecordRowShow = GetBooleanSetting(ConfigurationKey.ShowRecordRowShow, _ShowRecordRowShow)
-                _EditRecordRowEdit = GetBooleanSetting(ConfigurationKey.ShowRecordRowEdit, _ShowRecordRowEdit)
-                _EditRecordRowDelete = GetBooleanSetting(ConfigurationKey.ShowRecordRowDelete, _ShowRecordRowDelete)
+                _EditRecordRowShow = GetBooleanSetting(ConfigurationKey.EditRecordRowShow, _EditRecordRowShow)
+                _EditRecordRowEdit = GetBooleanSetting(ConfigurationKey.EditRecordRowEdit, _EditRecordRowEdit)
+                _EditRecordRowDelete = GetBooleanSetting(ConfigurationKey.EditRecordRowDelete, _EditRecordRowDelete)
                 _ShowTablePanelStyle = GetSetting(ConfigurationKey.ShowTablePanelStyle)
                 _ShowTableSize = GetSetting(ConfigurationKey.ShowTableSize)
                 _ForeignKeyLinks = GetSetting(ConfigurationKey.ForeignKeyLinks)
@@ -3220,6 +3228,9 @@ Public Class DesignerSettings
                 _EditTableScrolling = GetBooleanSetting(ConfigurationKey.EditTableScrolling, _EditTableScrolling)
                 _EditTable = GetBooleanSetting(ConfigurationKey.EditTable, _EditTable)
                 _WebReport = GetBooleanSetting(ConfigurationKey.WebReport, _WebReport)
+                _BlankPage = GetBooleanSetting(ConfigurationKey.BlankPage, _BlankPage)
+                _PageWithHeaderAndMenu = GetBooleanSetting(ConfigurationKey.PageWithHeaderAndMenu, _PageWithHeaderAndMenu)
+                _ScrollingContentPage = GetBooleanSetting(ConfigurationKey.ScrollingContentPage, _ScrollingContentPage)
                 _ShowTablePanelHeading = GetBooleanSetting(ConfigurationKey.ShowTablePanelHeading, _ShowTablePanelHeading)
                 _ShowTableColumnHeadings = GetBooleanSetting(ConfigurationKey.ShowTableColumnHeadings, _ShowTableColumnHeadings)
                 _ShowTablePaginationControl = GetBooleanSetting(ConfigurationKey.ShowTablePaginationControl, _ShowTablePaginationControl)

@@ -184,4 +184,40 @@ Public Class DesignerSettingsTests
         Assert.Equal("key5", Reload().MachineKey)
     End Sub
 
+    <Fact>
+    Public Sub SettingsOnceLostOnReloadComeBack()
+        Dim settings As DesignerSettings = Load(Entry("ShowRecordRowShow", "False"))
+        Assert.True(settings.EditRecordRowShow)
+
+        settings.EditRecordRowShow = False
+        settings.EditRecordRowEdit = False
+        settings.EditRecordRowDelete = False
+        settings.ShowTablePanelHeading = False
+        settings.EditTablePanelHeading = False
+        Assert.False(settings.ShowTablePanelHeading)
+        Assert.False(settings.EditTablePanelHeading)
+        settings.PageFooter = False
+        settings.PageHeader = False
+        settings.MenuControl = False
+        settings.EditSelectRecord = False
+        settings.ShowSearchPage = False
+        settings.EditSearchPage = False
+        settings.Theme = "Sea"
+        settings.DefaultDeploymentFolder = "deploy"
+        settings.BlankPage = True
+        settings.PageWithHeaderAndMenu = True
+        settings.ScrollingContentPage = True
+
+        settings = Reload()
+        For Each value As Boolean In {settings.EditRecordRowShow, settings.EditRecordRowEdit, settings.EditRecordRowDelete,
+                                      settings.ShowTablePanelHeading, settings.EditTablePanelHeading, settings.PageFooter,
+                                      settings.PageHeader, settings.MenuControl, settings.EditSelectRecord,
+                                      settings.ShowSearchPage, settings.EditSearchPage}
+            Assert.False(value)
+        Next
+        Assert.True(settings.BlankPage AndAlso settings.PageWithHeaderAndMenu AndAlso settings.ScrollingContentPage)
+        Assert.Equal("Sea", settings.Theme)
+        Assert.Equal("deploy", settings.DefaultDeploymentFolder)
+    End Sub
+
 End Class
