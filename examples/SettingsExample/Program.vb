@@ -11,7 +11,7 @@ Module Program
         Console.WriteLine("Theme colour:      " & settings.CameleonSelectedColor)
 
         If args.Length > 0 Then
-            settings.LastOpenApplication = Path.GetFullPath(args(0))
+            settings.LastOpenApplication = If(args(0) = "", args(0), Path.GetFullPath(args(0)))
             Console.WriteLine("Recent applications:")
             For Each application As String In {settings.RecentApplication1, settings.RecentApplication2,
                                                settings.RecentApplication3, settings.RecentApplication4,
