@@ -840,6 +840,9 @@ Public Class DesignerSettings
     Private _DevelopmentServerPort As String = "-1"
     Public Property DevelopmentServerPort() As String
         Get
+            If IsNothing(_DevelopmentServerPort) Then
+                _DevelopmentServerPort = "-1"
+            End If
             Return _DevelopmentServerPort
         End Get
         Set(ByVal Value As String)
@@ -1385,6 +1388,9 @@ Public Class DesignerSettings
     Private _SecurityRolesSearchPattern As String = ""
     Public Property SecurityRolesSearchPattern() As String
         Get
+            If IsNothing(_SecurityRolesSearchPattern) Then
+                _SecurityRolesSearchPattern = ""
+            End If
             Return _SecurityRolesSearchPattern
         End Get
         Set(ByVal Value As String)
@@ -1407,6 +1413,9 @@ Public Class DesignerSettings
     Private _SecurityRolesQty As String = ""
     Public Property SecurityRolesQty() As String
         Get
+            If IsNothing(_SecurityRolesQty) Then
+                _SecurityRolesQty = ""
+            End If
             Return _SecurityRolesQty
         End Get
         Set(ByVal Value As String)
@@ -1583,6 +1592,9 @@ Public Class DesignerSettings
     Private _DefaultDeploymentFolder As String = ""
     Public Property DefaultDeploymentFolder() As String
         Get
+            If IsNothing(_DefaultDeploymentFolder) Then
+                _DefaultDeploymentFolder = ""
+            End If
             Return _DefaultDeploymentFolder
         End Get
         Set(ByVal Value As String)
@@ -2944,8 +2956,8 @@ Public Class DesignerSettings
 
                 If Not IsNothing(GetSetting(ConfigurationKey.DatabaseType)) Then
                     Try
-                        If GetSetting(ConfigurationKey.DatabaseType) = WhichDatabaseTypeValue.MSAccess.ToString Then
-                            _DatabaseType = WhichDatabaseTypeValue.MSAccess
+                        If System.Enum.IsDefined(GetType(WhichDatabaseTypeValue), GetSetting(ConfigurationKey.DatabaseType)) Then
+                            _DatabaseType = CType(System.Enum.Parse(GetType(WhichDatabaseTypeValue), GetSetting(ConfigurationKey.DatabaseType)), WhichDatabaseTypeValue)
                         Else
                             _DatabaseType = WhichDatabaseTypeValue.MSSQLServer
                         End If
@@ -3130,18 +3142,17 @@ Public Class DesignerSettings
                 Dim num As Integer
 
                 ' Integer.TryParse returns False for Nothing, so an absent key behaves like bad
-                ' text. Once the file exists, SplitterDistance1 and SplitterDistance2 load as 0
-                ' rather than their initializers of 230 and 756, while SplitterDistance3 gets 500.
+                ' text, and each splitter distance falls back to its default (230, 756, 500).
                 If Integer.TryParse(GetSetting(ConfigurationKey.SplitterDistance1), num) Then
                     _SplitterDistance1 = num
                 Else
-                    _SplitterDistance1 = 0
+                    _SplitterDistance1 = 230
                 End If
 
                 If Integer.TryParse(GetSetting(ConfigurationKey.SplitterDistance2), num) Then
                     _SplitterDistance2 = num
                 Else
-                    _SplitterDistance2 = 0
+                    _SplitterDistance2 = 756
                 End If
 
                 If Integer.TryParse(GetSetting(ConfigurationKey.SplitterDistance3), num) Then

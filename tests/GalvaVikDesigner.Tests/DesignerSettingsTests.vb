@@ -34,7 +34,8 @@ Public Class DesignerSettingsTests
     Public Sub LoadReadsEachKindOfSettingAndFallsBackOnBadText()
         Dim settings As DesignerSettings = Load(Entry("ShowCategoryFilter", "True") & Entry("ViewSeeAlso", "yes") &
             Entry("DocumentationLevel", "Full") & Entry("SplitterDistance3", "321") & Entry("AppWizardHeight", "abc") &
-            Entry("FrameworkVersion", "v1_0") & Entry("CompilerValue", "Framework") & Entry("CodeLanguage", "VB"))
+            Entry("FrameworkVersion", "v1_0") & Entry("CompilerValue", "Framework") & Entry("CodeLanguage", "VB") &
+            Entry("DatabaseType", "Oracle"))
 
         Assert.True(settings.ShowCategoryFilter)
         Assert.False(settings.ViewSeeAlso)
@@ -46,6 +47,10 @@ Public Class DesignerSettingsTests
         Assert.Equal(WhichFrameworkVersion.v1_1, settings.FrameworkVersion)
         Assert.Equal(WhichCompilerValue.Framework, settings.CompilerValue)
         Assert.Equal(CodeLanguage.VB, settings.CodeLanguage)
+        Assert.Equal(WhichDatabaseTypeValue.Oracle, settings.DatabaseType)
+        Assert.Equal("-1", settings.DevelopmentServerPort)
+        Assert.Equal({"", "", ""}, {settings.DefaultDeploymentFolder, settings.SecurityRolesQty, settings.SecurityRolesSearchPattern})
+        Assert.Equal({230, 756}, {settings.SplitterDistance1, settings.SplitterDistance2})
 
         File.WriteAllText(ConfigPath, "not xml")
         settings = Reload()
