@@ -315,8 +315,7 @@ Public Class DesignerSettings
                 ' Boolean.Parse accepts "True" or "false" in any case, with surrounding white
                 ' space. Text such as "1" or "yes" throws and falls through to defaultVal. The
                 ' setters write Boolean.ToString, which gives "True" or "False".
-                Dim result As Boolean = Boolean.Parse(item.Value)
-                Return result
+                Return Boolean.Parse(item.Value)
             Catch
             End Try
         End If
@@ -393,7 +392,7 @@ Public Class DesignerSettings
             _appSettingsEditor = New AppSettingsEditor(_filePath)
         End If
 
-        Dim item As AppSettingsItem = _appSettingsEditor.Item(key.ToString)
+        Dim item As AppSettingsItem = _appSettingsEditor.Item(key)
         If Not IsNothing(item) Then
             _appSettingsEditor.Remove(item)
         End If
@@ -516,8 +515,7 @@ Public Class DesignerSettings
             _ApplicationType = Value
             ' GetAppTypeString and SharedUtils.GetAppTypeNum in the constructor must stay inverse
             ' for this value to round-trip.
-            Dim s As String = SharedUtils.GetAppTypeString(Value)
-            UpdateSetting(ConfigurationKey.ApplicationType, s)
+            UpdateSetting(ConfigurationKey.ApplicationType, SharedUtils.GetAppTypeString(Value))
         End Set
     End Property
 
@@ -2976,10 +2974,9 @@ Public Class DesignerSettings
 
                 If Not IsNothing(GetSetting(ConfigurationKey.AutoPopulateADConnectionStrings)) Then
                     Try
-                        Dim s As String = GetSetting(ConfigurationKey.AutoPopulateADConnectionStrings)
                         ' Boolean.TryParse writes False into the field when parsing fails. The
                         ' next line restores True, so bad text does not turn the option off.
-                        If Not Boolean.TryParse(s, _AutoPopulateADConnectionStrings) Then
+                        If Not Boolean.TryParse(GetSetting(ConfigurationKey.AutoPopulateADConnectionStrings), _AutoPopulateADConnectionStrings) Then
                             _AutoPopulateADConnectionStrings = True
                         End If
                     Catch e As Exception
@@ -2990,8 +2987,7 @@ Public Class DesignerSettings
                 ' 516 instead, assigned below after TryParse has already zeroed the field.
                 If Not IsNothing(GetSetting(ConfigurationKey.AppWizardHeight)) Then
                     Try
-                        Dim s As String = GetSetting(ConfigurationKey.AppWizardHeight)
-                        If Not Integer.TryParse(s, _AppWizardHeight) Then
+                        If Not Integer.TryParse(GetSetting(ConfigurationKey.AppWizardHeight), _AppWizardHeight) Then
                             _AppWizardHeight = 516
                         End If
                     Catch e As Exception
@@ -3002,8 +2998,7 @@ Public Class DesignerSettings
                 ' 950, assigned below after TryParse has already zeroed the field.
                 If Not IsNothing(GetSetting(ConfigurationKey.AppWizardWidth)) Then
                     Try
-                        Dim s As String = GetSetting(ConfigurationKey.AppWizardWidth)
-                        If Not Integer.TryParse(s, _AppWizardWidth) Then
+                        If Not Integer.TryParse(GetSetting(ConfigurationKey.AppWizardWidth), _AppWizardWidth) Then
                             _AppWizardWidth = 950
                         End If
                     Catch e As Exception
